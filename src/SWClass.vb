@@ -25,7 +25,7 @@ Public Class SWClass
         ' adding the menu item.
         m_SW.SetAddinCallbackInfo(
         Runtime.InteropServices.Marshal.GetHINSTANCE(
-        Reflection.Assembly.GetExecutingAssembly.GetModules()(0)).ToInt32,
+        Reflection.Assembly.GetExecutingAssembly.GetModules()(0)).ToInt64,
         Me, m_Cookie)
 
         m_SW.AddMenu(SldWorks.swDocumentTypes_e.swDocNONE, ".NET", 2)

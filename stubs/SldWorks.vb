@@ -7,7 +7,7 @@ Public Class SldWorks
     Dim m_Callbacks As Object
     Public Menus As New Dictionary(Of String, Dictionary(Of String, String))
 
-    Sub SetAddinCallbackInfo(ModuleHandle As Integer, Callbacks As Object, Cookie As Integer)
+    Sub SetAddinCallbackInfo(ModuleHandle As Long, Callbacks As Object, Cookie As Integer)
         m_Callbacks = Callbacks
     End Sub
 
